@@ -659,7 +659,9 @@ Partial Public Class Form1
         Dim Line As String = ""
 
         Try
-            RxBuffer += SerialPort1.ReadExisting()
+            ' Mono's ReadExisting waits for data when none has arrived, so it is called only when
+            ' some has.
+            If SerialPort1.BytesToRead > 0 Then RxBuffer += SerialPort1.ReadExisting()
             Dim Posn As Integer = InStr(RxBuffer, vbLf)
             ' An LF in the first position is not taken as a line, because at least one character,
             ' taken to be the CR, must come before it. If no complete line has arrived, "" is
