@@ -23,6 +23,8 @@ Partial Public Class Form1
     Private Sub Form1_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         'Close serial port before exit
         If SerialPort1.IsOpen Then CloseSerialPort()
+        'Close the log file so that its tail is written
+        If Button12.Text.StartsWith("Stop") Then csvfile.Close()
     End Sub
 
     Private Sub Form1_Shown(sender As Object, e As EventArgs) Handles Me.Shown
@@ -533,7 +535,7 @@ Partial Public Class Form1
                     If CheckBox2.Checked Then Status0 = Status0 Xor &H4     'VbHigh
                     If CheckBox3.Checked Then Status0 = Status0 Xor &H8     'Undervolt
                     If CheckBox5.Checked Then Status0 = Status0 Xor &H40    'RunDown/Off
-                    If (Status0 And &H50) = 0 Then
+                    If (Status0 And &H4D) = 0 Then
                         NumberOfMatches += 1
                     End If
                 End If

@@ -8,9 +8,9 @@ Partial Public Class Form1
     Private Sub CheckBox_Click(sender As Object, e As EventArgs) Handles CheckBox21.Click, CheckBox22.Click, CheckBox23.Click
         Dim CB As CheckBox = sender ' get the calling object
         Try
-            ' Click runs after the box has toggled, so a checked box sends Disable and an
-            ' unchecked one sends Enable; Tag holds the feature name sent after the command word.
-            If CB.Checked Then
+            ' Click runs after the box has toggled, so a cleared box sends Disable and a checked
+            ' one sends Enable; Tag holds the feature name sent after the command word.
+            If Not CB.Checked Then
                 SerialPort1.WriteLine("Disable " & CB.Tag.ToString)
                 ToolStripStatusLabel1.Text = "Disable " & CB.Tag.ToString & " command sent."
             Else
