@@ -74,7 +74,7 @@ Public MustInherit Class Bench
         Dim Answerer As New Windows.Forms.Timer With {.Interval = 50}
         AddHandler Answerer.Tick,
             Sub()
-                Dim Dialog As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) Not TypeOf f Is Form1 AndAlso Not TypeOf f Is Form2)
+                Dim Dialog As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Visible AndAlso Not TypeOf f Is Form1 AndAlso Not TypeOf f Is Form2)
                 If Dialog Is Nothing Then Return
                 Dim Reply As String = Pending.Dequeue()
                 If Pending.Count = 0 Then Answerer.Dispose()
