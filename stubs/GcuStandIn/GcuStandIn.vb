@@ -108,6 +108,7 @@ Module GcuStandIn
     ''' <summary>
     ''' Takes 133-byte XMODEM-CRC blocks (SOH, n, 255-n, 128 bytes, CRC high, low) until EOT. Start
     ''' and ACK characters are XORed with the device number: 0 is the GCU, 1 the engine starter.
+    ''' When no block comes within 1.5 s it starts again with its banner.
     ''' </summary>
     Sub BootLoader(ByVal Device As Integer)
         Port.Write({CByte(67 Xor Device)}, 0, 1)
@@ -119,7 +120,7 @@ Module GcuStandIn
             If First = 4 Then
                 Port.Write({CByte(6 Xor Device)}, 0, 1)
                 Console.WriteLine("Firmware for device " & Device & " taken: " & Blocks & " blocks, " & Blocks * 128 & " bytes")
-                Exit Do
+                Return
             End If
             If First = 1 Then
                 Dim Complete As Boolean = True
