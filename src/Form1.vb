@@ -1101,7 +1101,6 @@ Partial Public Class Form1
         Me.PerformLayout()
     End Sub
 
-
     ''' <summary>
     ''' With WithEvents, a method carrying a Handles clause for one of these fields is attached when
     ''' the field is assigned and detached when it is reassigned or set to Nothing. Renaming a field
