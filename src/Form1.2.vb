@@ -57,7 +57,8 @@ Partial Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' If PortName or Open throws, the error is shown and the controls keep their closed state.
+    ''' If PortName, Open or the first write throws, the error is shown, the port is closed again
+    ''' and the controls keep their closed state.
     ''' </summary>
     Private Sub OpenSerialPort()
         Try
@@ -95,6 +96,7 @@ Partial Public Class Form1
             ToolStripStatusLabel1.Text = "Serial port " + SerialPort1.PortName + " opened."
         Catch ex As Exception
             MessageBox.Show(ex.Message)
+            If SerialPort1.IsOpen Then CloseSerialPort()
         End Try
     End Sub
 
@@ -665,12 +667,12 @@ Partial Public Class Form1
             ' some has.
             If SerialPort1.BytesToRead > 0 Then RxBuffer += SerialPort1.ReadExisting()
             Dim Posn As Integer = InStr(RxBuffer, vbLf)
-            ' An LF in the first position is not taken as a line, because at least one character,
-            ' taken to be the CR, must come before it. If no complete line has arrived, "" is
-            ' returned and the partial text stays buffered for the next call.
-            If Posn >= 2 Then
+            ' An LF in the first position, whose CR came before the port opened, is dropped and ""
+            ' is returned. If no complete line has arrived, "" is returned and the partial text
+            ' stays buffered for the next call.
+            If Posn >= 1 Then
                 'found line terminator - assume CR before it
-                Line = Mid(RxBuffer, 1, Posn - 2)
+                Line = Mid(RxBuffer, 1, Math.Max(Posn - 2, 0))
                 RxBuffer = Mid(RxBuffer, Posn + 1)
             End If
         Catch ex As Exception

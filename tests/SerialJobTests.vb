@@ -38,6 +38,8 @@ Public Class SerialJobTests
     <Fact>
     Public Sub LiveValuesShowPowersTorqueTemperaturesAndStatus()
         OpenPort()
+        ' The port opened between a CR and its LF: the LF alone comes first.
+        Gcu.Write(vbLf)
         Send("Vba=12.0V Vbb=12.5V Vm=24.0V Vg=28.0V Vu=27.5V Vhv=48.0V Iba=10.0A Ibb=2.0A Ima=20.0A Imb=1.0A Ig=70.0A " &
              "Ic=100.0A Eba=5.0Wh Ebb=6.0Wh T=90 Tba=25 Tbb=-128 Tg=40 Te=30 Sg=03000 PWM=50.0 R0=128 R1=0 R3=130")
         Pump(300)
