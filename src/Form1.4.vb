@@ -1,9 +1,5 @@
-Imports System.IO
-
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
-
-    'Required by the Windows Form Designer
 
     Private Sub CheckBox_Click(sender As Object, e As EventArgs) Handles CheckBox21.Click, CheckBox22.Click, CheckBox23.Click
         Dim CB As CheckBox = sender ' get the calling object
