@@ -16,7 +16,7 @@ Partial Public Class Form1
         ' Static locals keep their values between calls, so the chart run start time and the
         ' in-progress flag carry over from one line to the next.
         Static StartTime As DateTime = DateTime.Now
-        Static LogComplete As Boolean = False
+        Static LogInProgress As Boolean = False
 
         ' Set only when this line holds a parsable R3 word, so CSV and chart logging happen only
         ' on lines that carry R3.
@@ -190,16 +190,16 @@ Partial Public Class Form1
                 ' calculate and display power
                 CalculatePower(Label6.Text, Label14.Text, 1800, Label78)
 
-                ' Despite its name, this sums the four powers returned below; the Vg/Ig power
-                ' above is left out of the total.
-                Dim totalCurrent As Integer = 0
+                ' Sums the four powers returned below; the Vg/Ig power above is left out of the
+                ' total.
+                Dim totalPower As Integer = 0
 
-                totalCurrent += CalculatePower(Label13.Text, Label7.Text, 500, Label76)
-                totalCurrent += CalculatePower(Label13.Text, Label8.Text, 500, Label77)
-                totalCurrent += CalculatePower(Label12.Text, Label18.Text, 450, Label32)
-                totalCurrent += CalculatePower(Label16.Text, Label36.Text, 450, Label42)
+                totalPower += CalculatePower(Label13.Text, Label7.Text, 500, Label76)
+                totalPower += CalculatePower(Label13.Text, Label8.Text, 500, Label77)
+                totalPower += CalculatePower(Label12.Text, Label18.Text, 450, Label32)
+                totalPower += CalculatePower(Label16.Text, Label36.Text, 450, Label42)
 
-                DisplayPower(totalCurrent, 1800, Label19)
+                DisplayPower(totalPower, 1800, Label19)
 
                 ' extract and calculate torque
                 Dim Current As Integer = 0
@@ -253,9 +253,8 @@ Partial Public Class Form1
                     ' log the data to an open form?
                     If Form2.Visible Then
 
-                        ' LogComplete being True means a chart run is in progress. A new run is
-                        ' started only when none is.
-                        If Not LogComplete Then
+                        ' A new run is started only when none is in progress.
+                        If Not LogInProgress Then
 
                             ' start of a new log
                             If Form2.RadioButton5.Checked Then ' plot speed vs time
@@ -268,7 +267,7 @@ Partial Public Class Form1
                                 ' moves its start past 0.
                                 Form2.Chart1.ChartAreas(0).AxisX.Minimum = Double.NaN
                                 StartTime = DateTime.Now
-                                LogComplete = True
+                                LogInProgress = True
 
                             ElseIf Speed > 0 Or PWM > 0 Then ' running or cranking
 
@@ -292,11 +291,11 @@ Partial Public Class Form1
                                 End If
                                 Form2.Chart1.ChartAreas(0).AxisX.Minimum = 0
                                 StartTime = DateTime.Now
-                                LogComplete = True
+                                LogInProgress = True
                             End If
                         End If
 
-                        If LogComplete Then
+                        If LogInProgress Then
 
                             ' log the data to the chart
                             Dim TimeDelta = DateTime.Now - StartTime
@@ -325,7 +324,7 @@ Partial Public Class Form1
                         ' Ending the run here means the next sample with speed or PWM above zero
                         ' starts a fresh run at time 0.
                         If Form2.RadioButton4.Checked And Speed = 0 And PWM = 0 Then
-                            LogComplete = False
+                            LogInProgress = False
                         End If
                     End If
                 End If
@@ -565,14 +564,14 @@ Partial Public Class Form1
     ''' </summary>
     Private Function XmodemSend(ByVal DeviceNumber As Integer, ByVal Data() As Byte, ByVal LastAddress As Integer) As Boolean
 
-        Dim Now = DateAndTime.Now
+        Dim WaitStart = DateAndTime.Now
 
         ' wait for XModem "C" start transfer character (could use a timer but I'll be lazy...)
 
         Do
             ' Any byte other than the start character is read and discarded. The transfer fails if
             ' none arrives within 1.5 s.
-            If (DateAndTime.Now.Subtract(Now)) > TimeSpan.FromMilliseconds(1500) Then
+            If (DateAndTime.Now.Subtract(WaitStart)) > TimeSpan.FromMilliseconds(1500) Then
                 MessageBox.Show("Could not establish connection with GCU." & vbCrLf & vbCrLf _
                                 & "Make sure that a GCU is connected to " & SerialPort1.PortName & ", and that it is turned on.", "Communications Error", MessageBoxButtons.OK, MessageBoxIcon.Hand)
                 Return False
@@ -648,12 +647,12 @@ Partial Public Class Form1
                 ' send the block
                 SerialPort1.DiscardInBuffer()
                 SerialPort1.Write(Buffer, 0, 133)
-                Now = DateAndTime.Now
+                WaitStart = DateAndTime.Now
 
                 ' wait for response
 
                 Do
-                    If DateAndTime.Now.Subtract(Now) > TimeSpan.FromMilliseconds(100) Then
+                    If DateAndTime.Now.Subtract(WaitStart) > TimeSpan.FromMilliseconds(100) Then
                         MessageBox.Show("Xmodem block acknowledge not received." & vbCrLf & vbCrLf _
                                         & "Firmware update aborted.", "Communications Error", MessageBoxButtons.OK, MessageBoxIcon.Hand)
                         Return False
@@ -685,11 +684,11 @@ Partial Public Class Form1
             ' send EOT
             SerialPort1.DiscardInBuffer()
             SerialPort1.Write(Buffer, 0, 1)
-            Now = DateAndTime.Now
+            WaitStart = DateAndTime.Now
 
             ' wait for response
             Do
-                If DateAndTime.Now.Subtract(Now) > TimeSpan.FromMilliseconds(100) Then
+                If DateAndTime.Now.Subtract(WaitStart) > TimeSpan.FromMilliseconds(100) Then
                     MessageBox.Show("Xmodem EOT acknowledge not received." & vbCrLf & vbCrLf _
                                     & "Firmware update aborted.", "Communications Error", MessageBoxButtons.OK, MessageBoxIcon.Hand)
 
