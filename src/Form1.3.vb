@@ -2,7 +2,6 @@ Option Compare Text
 
 Imports System.IO
 Imports System.IO.Ports
-Imports System.Threading
 
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
@@ -219,7 +218,6 @@ Partial Public Class Form1
                 ' For example, 100 A at 12.0 V and 50 % PWM gives 0.71 * 100 * 12 * 50 / 100 = 426
                 ' W.
                 Power = 0.71 * Current * Voltage * PWM / 100
-                Torque = 0
 
                 If Speed > 0 Then
                     ' Torque is power over angular speed 2 * pi * rpm / 60. For example, 426 W at
@@ -430,14 +428,12 @@ Partial Public Class Form1
                 Dim checksum As Integer = 0
                 For Each line In HexFileText
 
-                    Dim length As Integer = line.Length
-
                     ' calculate two complement checksum
                     checksum = 0
                     ' The sum runs over every byte after the colon, including the record checksum,
                     ' so a valid record sums to 0 in its low 8 bits. A blank line sums to 0 and is
                     ' skipped.
-                    For i = 2 To length Step 2
+                    For i = 2 To line.Length Step 2
                         checksum += CInt("&H" & Mid(line, i, 2))
                     Next
 
