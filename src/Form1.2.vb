@@ -1,7 +1,5 @@
 Option Compare Text
 
-Imports System.IO.Ports
-
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 

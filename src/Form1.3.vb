@@ -1,7 +1,6 @@
 Option Compare Text
 
 Imports System.IO
-Imports System.IO.Ports
 
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
